@@ -149,13 +149,13 @@ Public Class customization
 
 		' Animation is turned off so the frame indices set by hand in CustomActivity stay put.
 		rocketbutton.Animate = False
-		rocketsbought = False
+		rocketsbought = globalVariables.rockets
 		damagebar.Animate = False
 		speedbar.Animate = False
 		armorbar.Animate = False
 		addbutton1.Animate = False
 		addbutton2.Animate = False
-		addbutton2.Animate = False
+		addbutton3.Animate = False
 
 		' Entry prices are linear. Speed uses the level itself while damage and armor use level +
 		' 1, so damage 2 costs 9 and speed 2 costs 6.

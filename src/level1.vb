@@ -1802,7 +1802,7 @@ Public Class level1
         If enemy1.CollideAgainst(enemy2) Then
             Death.Play()
             enemy1health -= playerdmg
-            enemyhit2 = True
+            enemyhit1 = True
             enemyexplosioncheck1 = True
         End If
 
@@ -1822,7 +1822,7 @@ Public Class level1
 
         If enemy2.CollideAgainst(enemy3) Then
             enemy2health -= playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
@@ -1836,7 +1836,7 @@ Public Class level1
 
         If enemy3.CollideAgainst(enemy2) Then
             enemy3health -= playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If

@@ -2114,7 +2114,7 @@ Private Sub CustomInitialize()
         If enemy1.CollideAgainst(enemy2) Then
             Death.Play()
             enemy1health = enemy1health - playerdmg
-            enemyhit2 = True
+            enemyhit1 = True
             enemyexplosioncheck1 = True
         End If
         If enemy1.CollideAgainst(enemy3) Then
@@ -2144,19 +2144,19 @@ Private Sub CustomInitialize()
         End If
         If enemy2.CollideAgainst(enemy3) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
         If enemy2.CollideAgainst(enemy4) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
         If enemy2.CollideAgainst(enemy5) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
@@ -2169,19 +2169,19 @@ Private Sub CustomInitialize()
         End If
         If enemy3.CollideAgainst(enemy2) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If
         If enemy3.CollideAgainst(enemy4) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If
         If enemy3.CollideAgainst(enemy5) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If

@@ -1092,12 +1092,12 @@ Public Class level2
 
         ' first we set the distances from the missle to the enemy
 
-        distance11 = Math.Sqrt(((missle1.X - enemy1.X) * (missle1.X - enemy1.X)) + ((missle1.Y - enemy1.Y) * (missle1.Y - enemy1.Y)))
-        distance12 = Math.Sqrt(((missle1.X - enemy2.X) * (missle1.X - enemy2.X)) + ((missle1.Y - enemy2.Y) * (missle1.Y - enemy2.Y)))
-        distance13 = Math.Sqrt(((missle1.X - enemy3.X) * (missle1.X - enemy3.X)) + ((missle1.Y - enemy3.Y) * (missle1.Y - enemy3.Y)))
-        distance21 = Math.Sqrt(((missle2.X - enemy1.X) * (missle2.X - enemy1.X)) + ((missle2.Y - enemy1.Y) * (missle2.Y - enemy1.Y)))
-        distance22 = Math.Sqrt(((missle2.X - enemy2.X) * (missle2.X - enemy2.X)) + ((missle2.Y - enemy2.Y) * (missle2.Y - enemy2.Y)))
-        distance23 = Math.Sqrt(((missle2.X - enemy3.X) * (missle2.X - enemy3.X)) + ((missle2.Y - enemy3.Y) * (missle2.Y - enemy3.Y)))
+        distance11 = System.Math.Sqrt(((missle1.X - enemy1.X) * (missle1.X - enemy1.X)) + ((missle1.Y - enemy1.Y) * (missle1.Y - enemy1.Y)))
+        distance12 = System.Math.Sqrt(((missle1.X - enemy2.X) * (missle1.X - enemy2.X)) + ((missle1.Y - enemy2.Y) * (missle1.Y - enemy2.Y)))
+        distance13 = System.Math.Sqrt(((missle1.X - enemy3.X) * (missle1.X - enemy3.X)) + ((missle1.Y - enemy3.Y) * (missle1.Y - enemy3.Y)))
+        distance21 = System.Math.Sqrt(((missle2.X - enemy1.X) * (missle2.X - enemy1.X)) + ((missle2.Y - enemy1.Y) * (missle2.Y - enemy1.Y)))
+        distance22 = System.Math.Sqrt(((missle2.X - enemy2.X) * (missle2.X - enemy2.X)) + ((missle2.Y - enemy2.Y) * (missle2.Y - enemy2.Y)))
+        distance23 = System.Math.Sqrt(((missle2.X - enemy3.X) * (missle2.X - enemy3.X)) + ((missle2.Y - enemy3.Y) * (missle2.Y - enemy3.Y)))
 
         ' Then we run multiple tests to see which ship is the closest 11,12,13 , 21 22 23 each number line coresponds to a missle line
         'the second gun chosen can't be shooting the same target as the first or it would be a waste.
@@ -1677,7 +1677,7 @@ Public Class level2
             ' stays in enemydmg, so a second enemy shot landing in the same frame subtracts the
             ' rounded amount.
             health = health - enemydmg
-            enemydmg = Math.Round(enemydmg, 1)
+            enemydmg = System.Math.Round(enemydmg, 1)
             playerdmgtxt.DisplayText = enemydmg
             playerdmgtxt.X = Character.X
             playerdmgtxt.Y = Character.Y
@@ -1690,7 +1690,7 @@ Public Class level2
         If bullet8.CollideAgainst(Character) Then
             playerhit.Play()
             health = health - enemydmg
-            enemydmg = Math.Round(enemydmg, 1)
+            enemydmg = System.Math.Round(enemydmg, 1)
             playerdmgtxt.DisplayText = enemydmg
             playerdmgtxt.X = Character.X
             playerdmgtxt.Y = Character.Y
@@ -1703,7 +1703,7 @@ Public Class level2
         If bullet9.CollideAgainst(Character) Then
             playerhit.Play()
             health = health - enemydmg
-            enemydmg = Math.Round(enemydmg, 1)
+            enemydmg = System.Math.Round(enemydmg, 1)
             playerdmgtxt.DisplayText = enemydmg
             playerdmgtxt.X = Character.X
             playerdmgtxt.Y = Character.Y
@@ -1854,7 +1854,7 @@ Public Class level2
             ' playerdmg.
             Death.Play()
             enemy1health = enemy1health - playerdmg
-            enemyhit2 = True
+            enemyhit1 = True
             enemyexplosioncheck1 = True
         End If
 
@@ -1874,7 +1874,7 @@ Public Class level2
 
         If enemy2.CollideAgainst(enemy3) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
@@ -1888,7 +1888,7 @@ Public Class level2
 
         If enemy3.CollideAgainst(enemy2) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If

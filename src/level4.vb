@@ -3085,7 +3085,7 @@ Public Class level4
             Death.Play()
             enemy1health = enemy1health - playerdmg
 
-            enemyhit2 = True
+            enemyhit1 = True
 
             enemyexplosioncheck1 = True
 
@@ -3131,7 +3131,7 @@ Public Class level4
 
             enemy2health = enemy2health - playerdmg
 
-            enemyhit3 = True
+            enemyhit2 = True
 
             Collisionenemy2 = False
 
@@ -3143,7 +3143,7 @@ Public Class level4
 
             enemy2health = enemy2health - playerdmg
 
-            enemyhit3 = True
+            enemyhit2 = True
 
             Collisionenemy2 = False
 
@@ -3167,7 +3167,7 @@ Public Class level4
 
             enemy3health = enemy3health - playerdmg
 
-            enemyhit2 = True
+            enemyhit3 = True
 
             Collisionenemy3 = False
 
@@ -3179,7 +3179,7 @@ Public Class level4
 
             enemy3health = enemy3health - playerdmg
 
-            enemyhit2 = True
+            enemyhit3 = True
 
             Collisionenemy3 = False
 

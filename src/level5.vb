@@ -792,7 +792,7 @@ Partial Public Class level5
 
             End If
 
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = True And targetlocked = True Then
                 target1 = 4
                 targetlocked = False
 
@@ -806,11 +806,11 @@ Partial Public Class level5
                 target2 = 2
                 targetlocked1 = False
             End If
-            If distance23 > distance21 And distance23 > distance22 And distance21 > distance24 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
                 target2 = 3
                 targetlocked1 = False
             End If
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = True And targetlocked1 = True Then
                 target2 = 4
                 targetlocked1 = False
             End If
@@ -1701,7 +1701,7 @@ Partial Public Class level5
         If enemy1.CollideAgainst(enemy2) Then
             Death.Play()
             enemy1health = enemy1health - playerdmg
-            enemyhit2 = True
+            enemyhit1 = True
             enemyexplosioncheck1 = True
         End If
         ' Each pair of enemies is tested from both sides, so overlapping enemies both take
@@ -1726,13 +1726,13 @@ Partial Public Class level5
         End If
         If enemy2.CollideAgainst(enemy3) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
         If enemy2.CollideAgainst(enemy4) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
         End If
@@ -1744,13 +1744,13 @@ Partial Public Class level5
         End If
         If enemy3.CollideAgainst(enemy2) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If
         If enemy3.CollideAgainst(enemy4) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
         End If

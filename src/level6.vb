@@ -1782,7 +1782,7 @@ Dim ssSpeed as Integer = 2
         If enemy1.CollideAgainst(enemy2) Then
             Death.Play()
             enemy1health = enemy1health - playerdmg
-            enemyhit2 = TRUE
+            enemyhit1 = TRUE
             enemyexplosioncheck1 = TRUE
         End If
         If enemy1.CollideAgainst(enemy3) Then
@@ -1805,13 +1805,13 @@ Dim ssSpeed as Integer = 2
         End If
         If enemy2.CollideAgainst(enemy3) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = TRUE
+            enemyhit2 = TRUE
             Collisionenemy2 = FALSE
             enemyexplosioncheck2 = TRUE
         End If
         If enemy2.CollideAgainst(enemy4) Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = TRUE
+            enemyhit2 = TRUE
             Collisionenemy2 = FALSE
             enemyexplosioncheck2 = TRUE
         End If
@@ -1823,13 +1823,13 @@ Dim ssSpeed as Integer = 2
         End If
         If enemy3.CollideAgainst(enemy2) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = TRUE
+            enemyhit3 = TRUE
             Collisionenemy3 = FALSE
             enemyexplosioncheck3 = TRUE
         End If
         If enemy3.CollideAgainst(enemy4) Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = TRUE
+            enemyhit3 = TRUE
             Collisionenemy3 = FALSE
             enemyexplosioncheck3 = TRUE
         End If

@@ -691,12 +691,12 @@ Partial Public Class level7
                 targetlocked = False
             End If
 
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And distance14 > distance15 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And distance14 > distance15 And enemy4.X < 4 And misslecheck = True And targetlocked = True Then
                 target1 = 4
                 targetlocked = False
             End If
 
-            If distance15 > distance11 And distance15 > distance12 And distance15 > distance13 And distance15 > distance14 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance15 > distance11 And distance15 > distance12 And distance15 > distance13 And distance15 > distance14 And enemy5.X < 4 And misslecheck = True And targetlocked = True Then
                 target1 = 5
                 targetlocked = False
             End If
@@ -711,17 +711,17 @@ Partial Public Class level7
                 targetlocked1 = False
             End If
 
-            If distance23 > distance21 And distance23 > distance22 And distance21 > distance24 And distance23 > distance25 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And distance23 > distance25 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
                 target2 = 3
                 targetlocked1 = False
             End If
 
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And distance24 > distance25 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And distance24 > distance25 And enemy4.X < 4 And misslecheck = True And targetlocked1 = True Then
                 target2 = 4
                 targetlocked1 = False
             End If
 
-            If distance25 > distance21 And distance25 > distance22 And distance25 > distance23 And distance25 > distance24 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance25 > distance21 And distance25 > distance22 And distance25 > distance23 And distance25 > distance24 And enemy5.X < 4 And misslecheck = True And targetlocked1 = True Then
                 target2 = 5
                 targetlocked1 = False
             End If
@@ -752,7 +752,7 @@ Partial Public Class level7
             If target2 = 3 And missle2.Y < enemy3.Y Then missle2.YVelocity = 8
             If target2 = 4 And missle2.Y > enemy4.Y Then missle2.YVelocity = -8
             If target2 = 4 And missle2.Y < enemy4.Y Then missle2.YVelocity = 8
-            If target2 = 4 And missle2.Y > enemy5.Y Then missle2.YVelocity = -8
+            If target2 = 5 And missle2.Y > enemy5.Y Then missle2.YVelocity = -8
             If target2 = 5 And missle2.Y < enemy5.Y Then missle2.YVelocity = 8
 
             ' A direct hit only places the explosion where the missile was and parks the missile
@@ -1253,8 +1253,8 @@ Partial Public Class level7
         If bullet7.CollideAgainst(enemy1) = True Then
             enemy1health -= playerdmg
             enemyhit1 = True
-            bullet5.X = 58
-            bullet5.XVelocity = 0
+            bullet7.X = 58
+            bullet7.XVelocity = 0
         End If
         If bullet7.CollideAgainst(enemy2) = True Then
             enemy2health -= playerdmg
@@ -1624,7 +1624,7 @@ Partial Public Class level7
         If enemy1.CollideAgainst(enemy2) Then
             Death.Play()
             enemy1health -= playerdmg
-            enemyhit2 = True
+            enemyhit1 = True
             enemyexplosioncheck1 = True
         End If
         If enemy1.CollideAgainst(enemy3) = True Then
@@ -1640,25 +1640,25 @@ Partial Public Class level7
             enemy2health -= playerdmg : enemyhit2 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
         End If
         If enemy2.CollideAgainst(enemy3) = True Then
-            enemy2health -= playerdmg : enemyhit3 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
+            enemy2health -= playerdmg : enemyhit2 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
         End If
         If enemy2.CollideAgainst(enemy4) = True Then
-            enemy2health -= playerdmg : enemyhit3 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
+            enemy2health -= playerdmg : enemyhit2 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
         End If
         If enemy2.CollideAgainst(enemy5) = True Then
-            enemy2health -= playerdmg : enemyhit3 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
+            enemy2health -= playerdmg : enemyhit2 = True : Collisionenemy2 = False : enemyexplosioncheck2 = True
         End If
         If enemy3.CollideAgainst(enemy1) = True Then
             enemy3health -= playerdmg : enemyhit3 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
         End If
         If enemy3.CollideAgainst(enemy2) = True Then
-            enemy3health -= playerdmg : enemyhit2 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
+            enemy3health -= playerdmg : enemyhit3 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
         End If
         If enemy3.CollideAgainst(enemy4) = True Then
-            enemy3health -= playerdmg : enemyhit2 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
+            enemy3health -= playerdmg : enemyhit3 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
         End If
         If enemy3.CollideAgainst(enemy5) = True Then
-            enemy3health -= playerdmg : enemyhit2 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
+            enemy3health -= playerdmg : enemyhit3 = True : Collisionenemy3 = False : enemyexplosioncheck3 = True
         End If
         If enemy4.CollideAgainst(enemy1) = True Then
             enemy4health -= playerdmg : enemyhit4 = True : collisionenemy4 = False : enemyexplosioncheck4 = True

@@ -248,7 +248,7 @@ Public Class level8
         MyBase.Initialize(addToManagers)
 
         If addToManagers Then
-            AddToManagers()
+            Me.AddToManagers()
         End If
 
     End Sub
@@ -2270,7 +2270,7 @@ Public Class level8
             ' they overlap and are marked to explode.
             Death.Play()
             enemy1health = enemy1health - playerdmg
-            enemyhit2 = True
+            enemyhit1 = True
             enemyexplosioncheck1 = True
 
         End If
@@ -2300,21 +2300,21 @@ Public Class level8
         End If
         If enemy2.CollideAgainst(enemy3) = True Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
 
         End If
         If enemy2.CollideAgainst(enemy4) = True Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
 
         End If
         If enemy2.CollideAgainst(enemy5) = True Then
             enemy2health = enemy2health - playerdmg
-            enemyhit3 = True
+            enemyhit2 = True
             Collisionenemy2 = False
             enemyexplosioncheck2 = True
 
@@ -2327,21 +2327,21 @@ Public Class level8
         End If
         If enemy3.CollideAgainst(enemy2) = True Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
 
         End If
         If enemy3.CollideAgainst(enemy4) = True Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
 
         End If
         If enemy3.CollideAgainst(enemy5) = True Then
             enemy3health = enemy3health - playerdmg
-            enemyhit2 = True
+            enemyhit3 = True
             Collisionenemy3 = False
             enemyexplosioncheck3 = True
 

@@ -25,7 +25,7 @@ Public Class splash
         MyBase.Initialize(addToManagers)
 
         If addToManagers Then
-            AddToManagers()
+            Me.AddToManagers()
         End If
     End Sub
 
