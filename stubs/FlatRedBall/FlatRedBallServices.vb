@@ -44,7 +44,7 @@ Namespace FlatRedBall
                 If GetType(T) Is GetType(Scene) Then
                     mContent(key) = New Scene()
                 ElseIf GetType(T) Is GetType(SoundEffect) Then
-                    mContent(key) = New SoundEffect(New Byte(2205) {}, 22050, AudioChannels.Mono)
+                    mContent(key) = New SoundEffect(New Byte(1) {}, 22050, AudioChannels.Mono)
                 Else
                     mContent(key) = Song.FromUri(name, New Uri(IO.Path.Combine(AppContext.BaseDirectory, "silence.ogg")))
                 End If
@@ -67,6 +67,7 @@ Namespace FlatRedBall
         ''' screen manager then runs the screen and moves the clock on.
         ''' </summary>
         Public Shared Sub Update(ByVal keyboard As KeyboardState, ByVal mouse As MouseState)
+            FrameworkDispatcher.Update()
             InputManager.Update(keyboard, mouse)
             For Each sprite In SpriteManager.Sprites
                 sprite.TimedActivity(FrameTime)
