@@ -5,7 +5,6 @@ Imports FlatRedBall.Graphics
 Namespace FlatRedBall
 
     Public Class PositionedObject
-        Public Name As String
         Public X, Y, XVelocity, YVelocity, XAcceleration, YAcceleration As Single
         Public RotationZ, RotationZVelocity, RotationY As Single
 
@@ -56,7 +55,7 @@ Namespace FlatRedBall
 
         Public Function FindSpriteByName(ByVal name As String) As Sprite
             If Not Sprites.ContainsKey(name) Then
-                Sprites(name) = New Sprite With {.Name = name}
+                Sprites(name) = New Sprite()
                 SpriteManager.Sprites.Add(Sprites(name))
             End If
             Return Sprites(name)
@@ -64,7 +63,7 @@ Namespace FlatRedBall
 
         Public Function FindTextByName(ByVal name As String) As Text
             If Not Texts.ContainsKey(name) Then
-                Texts(name) = New Text With {.Name = name}
+                Texts(name) = New Text()
                 TextManager.Texts.Add(Texts(name))
             End If
             Return Texts(name)
