@@ -157,11 +157,11 @@ Public Class customization
 		addbutton2.Animate = False
 		addbutton3.Animate = False
 
-		' Entry prices are linear. Speed uses the level itself while damage and armor use level +
-		' 1, so damage 2 costs 9 and speed 2 costs 6.
-		spdcost = (globalVariables.speed * 3)
-		armorcost = (globalVariables.armor + 1) * 3
-		dmgcost = (globalVariables.damage + 1) * 3
+		' Entry prices are squared, as after a purchase. Speed uses the level itself while damage
+		' and armor use level + 1, so damage 2 costs 9 and speed 2 costs 4.
+		spdcost = (globalVariables.speed) ^ 2
+		armorcost = (globalVariables.armor + 1) ^ 2
+		dmgcost = (globalVariables.damage + 1) ^ 2
 		rocketcost = 300
 
 		' Rocket button frames: 0 is hover, 1 is idle, 2 is bought.

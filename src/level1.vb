@@ -538,7 +538,7 @@ Public Class level1
         cliploaded = True
         ' A clip of 5 matches ammo bar frames 0 to 5 and the refill in CustomActivity.
         clip = 5
-        ' songcount starts at 1 for the song end time songlength × songcount.
+        ' songcount starts at 1.
         globalVariables.songcount = 1
         globalVariables.killcount = 0
 
@@ -734,10 +734,8 @@ Public Class level1
             playingsong.YVelocity = 0
         End If
 
-        ' The end time is songlength × songcount, measured from the last clock reset. songcount
-        ' rises after each song, so a second song ends only after twice its length, for example
-        ' 190 × 2 = 380 seconds.
-        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        ' The end time is songlength, measured from the last clock reset, for example 190 seconds.
+        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount += 1
         End If
@@ -1291,6 +1289,7 @@ Public Class level1
             If missleexplosion1.CollideAgainst(enemy2) Then
                 enemy2health -= playerdmg
                 enemyhit2 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1301,6 +1300,7 @@ Public Class level1
             If missleexplosion1.CollideAgainst(enemy3) Then
                 enemy3health -= playerdmg
                 enemyhit3 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1803,6 +1803,7 @@ Public Class level1
             Death.Play()
             enemy1health -= playerdmg
             enemyhit1 = True
+            Collisionenemy1 = False
             enemyexplosioncheck1 = True
         End If
 
@@ -2399,9 +2400,9 @@ Public Class level1
             MoveToScreen(GetType(gameResults).FullName)
         End If
 
-        ' A loss also pays half the score as cash but leaves the level unchanged. The win block
-        ' above does not return, so a frame that meets both conditions runs both blocks.
-        If health <= 0 Then
+        ' A loss also pays half the score as cash but leaves the level unchanged. A frame that
+        ' already won does not run it.
+        If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash += globalVariables.score / 2
             FlatRedBall.SpriteManager.RemoveScene(b, True)

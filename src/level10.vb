@@ -743,10 +743,9 @@ Private Sub CustomInitialize()
             playingsong.YVelocity = 0
         End If
 
-        ' The switch compares the time since the last pick against songlength * songcount, and
-        ' songcount rises with every switch. Example: the second pick (songcount 2) of the
-        ' 270-second track switches only after CurrentTime passes 540.
-        If TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        ' The switch compares the time since the last pick against songlength, and songcount
+        ' rises with every switch. Example: the 270-second track switches after 270 seconds.
+        If TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount = globalVariables.songcount + 1
         End If
@@ -1373,6 +1372,7 @@ Private Sub CustomInitialize()
             If missleexplosion1.CollideAgainst(enemy2) Then 'removes damage from the enemy's health
                 enemy2health = enemy2health - playerdmg
                 enemyhit2 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1382,6 +1382,7 @@ Private Sub CustomInitialize()
             If missleexplosion1.CollideAgainst(enemy3) Then 'removes damage from the enemy's health
                 enemy3health = enemy3health - playerdmg
                 enemyhit3 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1391,6 +1392,7 @@ Private Sub CustomInitialize()
             If missleexplosion1.CollideAgainst(enemy4) Then 'removes damage from the enemy's health
                 enemy4health = enemy4health - playerdmg
                 enemyhit4 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1400,6 +1402,7 @@ Private Sub CustomInitialize()
             If missleexplosion1.CollideAgainst(enemy5) Then 'removes damage from the enemy's health
                 enemy5health = enemy5health - playerdmg
                 enemyhit5 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -2115,6 +2118,7 @@ Private Sub CustomInitialize()
             Death.Play()
             enemy1health = enemy1health - playerdmg
             enemyhit1 = True
+            Collisionenemy1 = False
             enemyexplosioncheck1 = True
         End If
         If enemy1.CollideAgainst(enemy3) Then
@@ -2874,7 +2878,7 @@ Private Sub CustomInitialize()
             MoveToScreen(GetType(gameResults).FullName) 'move to results screen
         End If
         ' Death pays the same half-score cash as clearing but leaves the unlocked level alone.
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
 
 
             levelfail.Play()

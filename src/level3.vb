@@ -715,7 +715,7 @@ Public Class level3
         If songplaying = False Then
             songchoice = FlatRedBallServices.Random.Next(0, 3)
             ' The game clock goes back to 0 whenever a song is being chosen, because the
-            ' end-of-song test below compares the clock against songlength times songcount.
+            ' end-of-song test below compares the clock against songlength.
             TimeManager.CurrentTime = 0
             songstart = True
         End If
@@ -756,9 +756,9 @@ Public Class level3
             playingsong.YVelocity = 0
         End If
 
-        ' Example: with songlength 190 and songcount 1, the next song is chosen once the clock
+        ' Example: with songlength 190, the next song is chosen once the clock
         ' passes 190 seconds. Until then the song repeats on its own because IsRepeating is set.
-        If TimeManager.CurrentTime > songlength * songcount Then
+        If TimeManager.CurrentTime > songlength Then
             songplaying = False
             songcount = songcount + 1
         End If
@@ -1349,6 +1349,7 @@ Public Class level3
             If missleexplosion1.CollideAgainst(enemy2) Then
                 enemy2health = enemy2health - playerdmg
                 enemyhit2 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1359,6 +1360,7 @@ Public Class level3
             If missleexplosion1.CollideAgainst(enemy3) Then
                 enemy3health = enemy3health - playerdmg
                 enemyhit3 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1853,6 +1855,7 @@ Public Class level3
             Death.Play()
             enemy1health = enemy1health - playerdmg
             enemyhit1 = True
+            Collisionenemy1 = False
             enemyexplosioncheck1 = True
         End If
 
@@ -2489,7 +2492,7 @@ Public Class level3
 
         ' Running out of health still pays half the score as cash before leaving for the results
         ' screen.
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             cash = cash + (score / 2)
 

@@ -1080,10 +1080,9 @@ Public Class level4
 
         End If
 
-        ' A song counts as finished when the time since the reset passes songlength × songcount.
-        ' songcount grows by one per switch, so with songcount 2 the 190-second song is replaced
-        ' after 380 seconds.
-        If TimeManager.CurrentTime > songlength * songcount Then
+        ' A song counts as finished when the time since the reset passes songlength, so the
+        ' 190-second song is replaced after 190 seconds.
+        If TimeManager.CurrentTime > songlength Then
 
             songplaying = False
 
@@ -2050,6 +2049,8 @@ Public Class level4
 
                 enemyhit2 = True
 
+                missle1.X = 60
+
                 missle1.XVelocity = 0
 
                 missle1.YVelocity = 0
@@ -2067,6 +2068,8 @@ Public Class level4
                 enemy3health = enemy3health - playerdmg
 
                 enemyhit3 = True
+                missle1.X = 60
+
                 missle1.XVelocity = 0
 
                 missle1.YVelocity = 0
@@ -2084,6 +2087,8 @@ Public Class level4
                 enemy4health = enemy4health - playerdmg
 
                 enemyhit4 = True
+
+                missle1.X = 60
 
                 missle1.XVelocity = 0
 
@@ -3086,6 +3091,8 @@ Public Class level4
             enemy1health = enemy1health - playerdmg
 
             enemyhit1 = True
+
+            Collisionenemy1 = False
 
             enemyexplosioncheck1 = True
 
@@ -4241,7 +4248,7 @@ Public Class level4
 
         ' Nothing converts to 0 for a Double, so this is the same test as health <= 0. It is the
         ' losing end of the level.
-        If health <= Nothing Then
+        If health <= Nothing And Not IsActivityFinished Then
 
             levelfail.Play()
             ' Losing still pays half the score as cash but leaves level unchanged.

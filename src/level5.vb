@@ -461,7 +461,7 @@ Partial Public Class level5
         End If
 
 
-        If TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        If TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount = globalVariables.songcount + 1
         End If
@@ -1069,6 +1069,7 @@ Partial Public Class level5
                 enemy2health = enemy2health - playerdmg
                 enemyhit2 = True
 
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1082,6 +1083,7 @@ Partial Public Class level5
                 enemy3health = enemy3health - playerdmg
                 enemyhit3 = True
 
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1095,6 +1097,7 @@ Partial Public Class level5
                 enemy4health = enemy4health - playerdmg
                 enemyhit4 = True
 
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1702,6 +1705,7 @@ Partial Public Class level5
             Death.Play()
             enemy1health = enemy1health - playerdmg
             enemyhit1 = True
+            Collisionenemy1 = False
             enemyexplosioncheck1 = True
         End If
         ' Each pair of enemies is tested from both sides, so overlapping enemies both take
@@ -2339,7 +2343,7 @@ Partial Public Class level5
         End If
         ' A loss pays out the same half of the score as a win, but leaves globalVariables.level
         ' unchanged.
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
             SpriteManager.RemoveScene(level1, True)

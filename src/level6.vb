@@ -673,9 +673,9 @@ Dim ssSpeed as Integer = 2
             playingsong.YVelocity = 0
         End If
 
-        ' The limit is songlength times songcount, and songcount grows by one each time it is
-        ' passed. With songcount 1, the 190-second track trips this check after 190 seconds.
-        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        ' The limit is songlength, and songcount grows by one each time it is passed. The
+        ' 190-second track trips this check after 190 seconds.
+        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount = globalVariables.songcount + 1
         End If
@@ -1216,6 +1216,7 @@ Dim ssSpeed as Integer = 2
             If missleexplosion1.CollideAgainst(enemy2) Then
                 enemy2health = enemy2health - playerdmg
                 enemyhit2 = TRUE
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1226,6 +1227,7 @@ Dim ssSpeed as Integer = 2
             If missleexplosion1.CollideAgainst(enemy3) Then
                 enemy3health = enemy3health - playerdmg
                 enemyhit3 = TRUE
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1235,6 +1237,7 @@ Dim ssSpeed as Integer = 2
             If missleexplosion1.CollideAgainst(enemy4) Then
                 enemy4health = enemy4health - playerdmg
                 enemyhit4 = TRUE
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1783,6 +1786,7 @@ Dim ssSpeed as Integer = 2
             Death.Play()
             enemy1health = enemy1health - playerdmg
             enemyhit1 = TRUE
+            Collisionenemy1 = FALSE
             enemyexplosioncheck1 = TRUE
         End If
         If enemy1.CollideAgainst(enemy3) Then
@@ -2431,7 +2435,7 @@ Dim ssSpeed as Integer = 2
 
 
         ' A loss still pays half the score as cash but leaves the level unchanged.
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
             FlatRedBall.SpriteManager.RemoveScene(level1, True)

@@ -436,7 +436,7 @@ Partial Public Class level7
 
         If playingsong.Y > 24 Then playingsong.YVelocity = 0
         '#######################################
-        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount += 1
         End If
@@ -943,6 +943,7 @@ Partial Public Class level7
             If missleexplosion1.CollideAgainst(enemy2) = True Then
                 enemy2health -= playerdmg
                 enemyhit2 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -952,6 +953,7 @@ Partial Public Class level7
             If missleexplosion1.CollideAgainst(enemy3) = True Then
                 enemy3health -= playerdmg
                 enemyhit3 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -961,6 +963,7 @@ Partial Public Class level7
             If missleexplosion1.CollideAgainst(enemy4) = True Then
                 enemy4health -= playerdmg
                 enemyhit4 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -970,6 +973,7 @@ Partial Public Class level7
             If missleexplosion1.CollideAgainst(enemy5) = True Then
                 enemy5health -= playerdmg
                 enemyhit5 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1625,6 +1629,7 @@ Partial Public Class level7
             Death.Play()
             enemy1health -= playerdmg
             enemyhit1 = True
+            Collisionenemy1 = False
             enemyexplosioncheck1 = True
         End If
         If enemy1.CollideAgainst(enemy3) = True Then
@@ -2242,7 +2247,7 @@ Partial Public Class level7
 
         ' A loss still pays half the score as cash and tears down the same objects, but leaves the
         ' level unlocked as it was.
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash += globalVariables.score / 2
             FlatRedBall.SpriteManager.RemoveScene(Me.level1, True)

@@ -570,7 +570,7 @@ Public Class level8
         reflectortrue = True
         cliploaded = True
         clip = 5
-        ' The song timer threshold is songlength × songcount, so it starts at one song length.
+        ' The song timer threshold is one song length.
         globalVariables.songcount = 1
         globalVariables.killcount = 0
         enemy1health = 10
@@ -767,9 +767,9 @@ Public Class level8
         If playingsong.Y > 24 Then
             playingsong.YVelocity = 0
         End If
-        ' The switch happens once CurrentTime passes songlength × songcount. With songcount 1 and
-        ' the 190-second track, the next pick comes after 190 seconds of game time.
-        If TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        ' The switch happens once CurrentTime passes songlength. With the 190-second track, the
+        ' next pick comes after 190 seconds of game time.
+        If TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount = globalVariables.songcount + 1
 
@@ -1435,6 +1435,7 @@ Public Class level8
             If missleexplosion1.CollideAgainst(enemy2) = True Then
                 enemy2health = enemy2health - playerdmg
                 enemyhit2 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1446,6 +1447,7 @@ Public Class level8
             If missleexplosion1.CollideAgainst(enemy3) = True Then
                 enemy3health = enemy3health - playerdmg
                 enemyhit3 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1457,6 +1459,7 @@ Public Class level8
             If missleexplosion1.CollideAgainst(enemy4) = True Then
                 enemy4health = enemy4health - playerdmg
                 enemyhit4 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1468,6 +1471,7 @@ Public Class level8
             If missleexplosion1.CollideAgainst(enemy5) = True Then
                 enemy5health = enemy5health - playerdmg
                 enemyhit5 = True
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -2271,6 +2275,7 @@ Public Class level8
             Death.Play()
             enemy1health = enemy1health - playerdmg
             enemyhit1 = True
+            Collisionenemy1 = False
             enemyexplosioncheck1 = True
 
         End If
@@ -3146,7 +3151,7 @@ Public Class level8
             ' Both the win and the loss lead to the same results screen.
             MoveToScreen(GetType(gameResults).FullName)
         End If
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
             ' Losing still pays out half the score but leaves the level unchanged.
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)

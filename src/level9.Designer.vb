@@ -537,7 +537,7 @@ Partial Public Class level9
             playingsong.YVelocity = 0
         End If
 
-        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength * globalVariables.songcount Then
+        If FlatRedBall.TimeManager.CurrentTime > globalVariables.songlength Then
             globalVariables.songplaying = False
             globalVariables.songcount = globalVariables.songcount + 1
         End If
@@ -1102,6 +1102,7 @@ Partial Public Class level9
                 enemy2health = enemy2health - playerdmg
 
                 enemyhit2 = true
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1113,6 +1114,7 @@ Partial Public Class level9
                 enemy3health = enemy3health - playerdmg
 
                 enemyhit3 = true
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1124,6 +1126,7 @@ Partial Public Class level9
                 enemy4health = enemy4health - playerdmg
 
                 enemyhit4 = true
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1135,6 +1138,7 @@ Partial Public Class level9
                 enemy5health = enemy5health - playerdmg
 
                 enemyhit5 = true
+                missle1.X = 60
                 missle1.XVelocity = 0
                 missle1.YVelocity = 0
                 missle1.XAcceleration = 0
@@ -1831,6 +1835,7 @@ Partial Public Class level9
             enemy1health = enemy1health - playerdmg
 
             enemyhit1 = true
+            Collisionenemy1 = false
             enemyexplosioncheck1 = true
         End If
         If enemy1.CollideAgainst(enemy3) Then
@@ -2625,7 +2630,7 @@ Partial Public Class level9
         '----------------------------------------------------------------------------------------------------------------------
         '---------------------player dies-----------------------------------------------------------------
         '------------------------------------------------------------------------------------------------------------------
-        If health <= 0 Then
+        If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
             SpriteManager.RemoveScene(level1, true)

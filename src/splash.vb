@@ -133,9 +133,8 @@ Public Class splash
         globalVariables.armor = 0
         globalVariables.cash = 10
         globalVariables.level = 1
-        ' Plays the intro only on frames where TimeManager time, in seconds, is still under 0.01;
-        ' later frames never start it again.
-        If (FlatRedBall.TimeManager.CurrentTime < .01) Then
+        ' Plays the intro only on the screen's first frame; later frames never start it again.
+        If firstTimeCalled Then
             intro.Play()
 
         End If

@@ -90,6 +90,34 @@ Public Class LevelTests
     End Sub
 
     <Fact>
+    Public Sub Level7MissilesLockTheFarthestEnemyLeftOfX4AndSteerToIt()
+        globalVariables.rocketson = True
+        StartLevel(GetType(level7))
+        Place("levelseven", "Missle1", 15, -14)
+        Place("levelseven", "Missle2", 15, 14)
+        Place("levelseven", "enemyship1", 0, -5)
+        Place("levelseven", "enemyship2", 0, 5)
+        Place("levelseven", "enemyship3", 5, 10)
+        Place("levelseven", "enemyship4", -10, 14)
+        Place("levelseven", "enemyship5", -10, -14)
+        Frame(keys:={Keys.D})
+        Assert.Equal(8, SpriteOf(SceneFile("levelseven"), "Missle1").YVelocity)
+        Assert.Equal(-8, SpriteOf(SceneFile("levelseven"), "Missle2").YVelocity)
+    End Sub
+
+    <Fact>
+    Public Sub Level7RammedEnemy1StopsSpinningOnceItCrashesIntoEnemy2()
+        StartLevel(GetType(level7))
+        Place("levelseven", "ship11", -10, 5)
+        Place("levelseven", "enemyship1", -10, 5)
+        Place("levelseven", "enemyship2", -10, 5)
+        Frame()
+        Place("levelseven", "ship11", 10, -5)
+        Frame()
+        Assert.Equal(0, SpriteOf(SceneFile("levelseven"), "enemyship1").RotationZVelocity)
+    End Sub
+
+    <Fact>
     Public Sub Level7ReflectedShotOnEnemy1LeavesThePlayersShotFlying()
         StartLevel(GetType(level7))
         Place("levelseven", "enemyship1", -10, 10)

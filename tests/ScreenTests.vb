@@ -97,18 +97,23 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub ShopSellsAnUpgradeOnlyForEnoughCash()
+    Public Sub ShopSellsAnUpgradeOnlyForEnoughCashAtTheSamePriceAfterReentry()
         globalVariables.damage = 0
         globalVariables.cash = 10
         OpenShop()
         Click(10, 0)
         Assert.Equal(1, globalVariables.damage)
-        Assert.Equal(7, globalVariables.cash)
+        Assert.Equal(9, globalVariables.cash)
+
+        OpenShop()
+        Click(10, 0)
+        Assert.Equal(2, globalVariables.damage)
+        Assert.Equal(5, globalVariables.cash)
 
         globalVariables.cash = 2
         OpenShop()
         Click(10, 0)
-        Assert.Equal(1, globalVariables.damage)
+        Assert.Equal(2, globalVariables.damage)
         Assert.Equal(2, globalVariables.cash)
     End Sub
 
