@@ -25,14 +25,14 @@ Public Class customization
 
 	''' <summary>
 	''' Order matters: static content loads first, then the base setup. CustomInitialize runs inside
-	''' AddToManagers, so when addToManagers__1 is False no sprites are loaded and CustomActivity
+	''' AddToManagers, so when shouldAddToManagers is False no sprites are loaded and CustomActivity
 	''' must not run.
 	''' </summary>
-	Public Overrides Sub Initialize(ByVal addToManagers__1 As Boolean)
+	Public Overrides Sub Initialize(ByVal shouldAddToManagers As Boolean)
 		LoadStaticContent(ContentManagerName)
 		PostInitialize()
-		MyBase.Initialize(addToManagers__1)
-		If addToManagers__1 Then
+		MyBase.Initialize(shouldAddToManagers)
+		If shouldAddToManagers Then
 			AddToManagers()
 		End If
 	End Sub

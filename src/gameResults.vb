@@ -19,14 +19,14 @@ Public Class gameResults
 
     End Sub
 
-    Public Overrides Sub Initialize(ByVal addToManagers__1 As Boolean)
+    Public Overrides Sub Initialize(ByVal shouldAddToManagers As Boolean)
 
         LoadStaticContent(ContentManagerName)
 
         PostInitialize()
-        MyBase.Initialize(addToManagers__1)
+        MyBase.Initialize(shouldAddToManagers)
 
-        If (addToManagers__1) Then
+        If (shouldAddToManagers) Then
             AddToManagers()
         End If
 
@@ -58,11 +58,11 @@ Public Class gameResults
 
     Public Overridable Sub PostInitialize()
 
-        Dim bOld As Boolean
-        bOld = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
+        Dim oldShapeManagerSuppressAdd As Boolean
+        oldShapeManagerSuppressAdd = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
         FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = True
 
-        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = bOld
+        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = oldShapeManagerSuppressAdd
 
     End Sub
 

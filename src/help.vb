@@ -30,14 +30,14 @@ Public Class help
     ''' Static content is loaded before the base initializes. The sprites only exist once
     ''' AddToManagers has run, and CustomActivity assumes they do.
     ''' </summary>
-    Public Overrides Sub Initialize(ByVal addToManagers__1 As Boolean)
+    Public Overrides Sub Initialize(ByVal shouldAddToManagers As Boolean)
 
         LoadStaticContent(ContentManagerName)
 
         PostInitialize()
-        MyBase.Initialize(addToManagers__1)
+        MyBase.Initialize(shouldAddToManagers)
 
-        If (addToManagers__1) Then
+        If (shouldAddToManagers) Then
             AddToManagers()
         End If
 
@@ -82,12 +82,12 @@ Public Class help
     ''' </summary>
     Public Overridable Sub PostInitialize()
 
-        Dim bOld As Boolean
-        bOld = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
+        Dim oldShapeManagerSuppressAdd As Boolean
+        oldShapeManagerSuppressAdd = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
         FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = True
 
 
-        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = bOld
+        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = oldShapeManagerSuppressAdd
 
     End Sub
 

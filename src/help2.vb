@@ -33,14 +33,14 @@ Public Class help2
     ''' Static content is loaded before the base initializes. The sprites only exist once
     ''' AddToManagers has run, and CustomActivity reads cursor, play and menu without a check.
     ''' </summary>
-    Public Overrides Sub Initialize(ByVal addToManagers__1 As Boolean)
+    Public Overrides Sub Initialize(ByVal shouldAddToManagers As Boolean)
 
         LoadStaticContent(ContentManagerName)
 
         PostInitialize()
-        MyBase.Initialize(addToManagers__1)
+        MyBase.Initialize(shouldAddToManagers)
 
-        If (addToManagers__1) Then
+        If (shouldAddToManagers) Then
             AddToManagers()
         End If
 
@@ -85,12 +85,12 @@ Public Class help2
     ''' </summary>
     Public Overridable Sub PostInitialize()
 
-        Dim bOld As Boolean
-        bOld = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
+        Dim oldShapeManagerSuppressAdd As Boolean
+        oldShapeManagerSuppressAdd = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
         FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = True
 
 
-        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = bOld
+        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = oldShapeManagerSuppressAdd
 
     End Sub
 

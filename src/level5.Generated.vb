@@ -229,14 +229,14 @@ Partial Public Class level5
 
     ''' <summary>
     ''' Static content loads first, then PostInitialize, then the base screen. CustomInitialize runs
-    ''' only through AddToManagers, so with addToManagers__1 False none of the level's sprites are
+    ''' only through AddToManagers, so with shouldAddToManagers False none of the level's sprites are
     ''' loaded.
     ''' </summary>
-    Public Overrides Sub Initialize(ByVal addToManagers__1 As Boolean)
+    Public Overrides Sub Initialize(ByVal shouldAddToManagers As Boolean)
         LoadStaticContent(ContentManagerName)
         PostInitialize
-        MyBase.Initialize(addToManagers__1)
-        If (addToManagers__1 = true) Then
+        MyBase.Initialize(shouldAddToManagers)
+        If (shouldAddToManagers = true) Then
             AddToManagers
         End If
     End Sub

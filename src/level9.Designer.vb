@@ -22,13 +22,13 @@ Partial Public Class level9
 
 #Region "Initialize"
 
-    Public Overrides Sub Initialize(ByVal addToManagers__1 As Boolean)
+    Public Overrides Sub Initialize(ByVal shouldAddToManagers As Boolean)
         LoadStaticContent(ContentManagerName)
         PostInitialize()
 
-        MyBase.Initialize(addToManagers__1)
+        MyBase.Initialize(shouldAddToManagers)
 
-        If addToManagers__1 Then
+        If shouldAddToManagers Then
             AddToManagers()
         End If
 

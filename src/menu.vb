@@ -129,7 +129,7 @@ Public Class menu
 
     Public Overridable Sub PostInitialize()
 
-        Dim oldShift As Boolean = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
+        Dim oldShapeManagerSuppressAdd As Boolean = FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue
         ' The previous value is restored before returning, so callers see the setting
         ' unchanged.
         FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = true
@@ -137,7 +137,7 @@ Public Class menu
         ' After this code executes an entity will be immediately added when its Visible property
         ' is set to true.  This is used in the Entity.AddToManagers method, and is usually a bad
         ' thing to do if the Entity was created through the LevelEditor.
-        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = oldShift
+        FlatRedBall.Math.Geometry.ShapeManager.SuppressAddingOnVisibilityTrue = oldShapeManagerSuppressAdd
 
     End Sub
     Public Overridable Sub AddToManagersBottomUp()
