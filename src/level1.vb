@@ -164,7 +164,7 @@ Public Class level1
     Private playerhitcounter As Double
     Private reloadcounter As Double
 
-    Private b As FlatRedBall.Scene
+    Private levelScene As FlatRedBall.Scene
 
     Private tool As tools = New tools()
 
@@ -348,7 +348,7 @@ Public Class level1
 
     Private Sub CustomInitialize()
 
-        b = tool.loadScene("Content\\levels\\leveloneone.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\leveloneone.scnx", ContentManagerName)
 
         ' currentship must be 1 or 11. Any other value leaves Character Nothing, and the first
         ' frame of CustomActivity dereferences it. The ship not chosen becomes extraship.
@@ -2332,7 +2332,7 @@ Public Class level1
                 globalVariables.level = 2
             End If
             ' The scene, texts and level sprites are removed before moving to the results screen.
-            FlatRedBall.SpriteManager.RemoveScene(b, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
             FlatRedBall.Graphics.TextManager.RemoveText(multiplierX)
@@ -2405,7 +2405,7 @@ Public Class level1
         If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash += globalVariables.score / 2
-            FlatRedBall.SpriteManager.RemoveScene(b, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
             FlatRedBall.Graphics.TextManager.RemoveText(multiplierX)

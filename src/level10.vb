@@ -219,7 +219,7 @@ Public Class level10
     Dim reloadcounter As Double
 
     'generic setup crap
-    Dim level1 As Scene
+    Dim levelScene As Scene
     Dim tool As New tools
     Dim stars(60) As Sprite 'random stars in the back ground
     Dim s As Integer 'random star counter
@@ -363,7 +363,7 @@ End Sub
 ''' Runs from AddToManagers and sets up one play of the level.
 ''' </summary>
 Private Sub CustomInitialize()
-        level1 = tool.loadScene("Content\\levels\\levelten.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\levelten.scnx", ContentManagerName)
 
         ' currentship must be 1 or 11; any other value leaves Character Nothing and CustomActivity
         ' will fail. X 8 is the ship's column, and the laser free test and the enemy push-back
@@ -2806,7 +2806,7 @@ Private Sub CustomInitialize()
                 globalVariables.level = 8 'unlocks next level and vars
             End If
             'removes the level's scene, text and sprites
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
             TextManager.RemoveText(multiplierX)
@@ -2886,7 +2886,7 @@ Private Sub CustomInitialize()
 
 
             'removes the level's scene, text and sprites
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
             TextManager.RemoveText(multiplierX)

@@ -182,7 +182,7 @@ Public Class level2
     Private playerhitcounter As Double
     Private reloadcounter As Double
 
-    Private level1 As Scene
+    Private levelScene As Scene
 
     Dim tool As New tools
 
@@ -347,7 +347,7 @@ Public Class level2
 
     Private Sub CustomInitialize()
 
-        level1 = tool.loadScene("Content\\levels\\leveltwo.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\leveltwo.scnx", ContentManagerName)
         ' currentship must be 1 or 11. Any other value leaves Character unset, and every frame of
         ' CustomActivity reads Character.
         If globalVariables.currentship = 1 Then
@@ -2410,7 +2410,7 @@ Public Class level2
                 ' the later unlock.
                 globalVariables.level = 3
             End If
-            FlatRedBall.SpriteManager.RemoveScene(level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
@@ -2498,7 +2498,7 @@ Public Class level2
             levelfail.Play()
             cash = cash + (score / 2)
 
-            FlatRedBall.SpriteManager.RemoveScene(level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)

@@ -181,7 +181,7 @@ Public Class level3
     Private playerhitcounter As Double
     Private reloadcounter As Double
 
-    Private level1 As Scene
+    Private levelScene As Scene
 
     Dim tool As New tools
 
@@ -346,7 +346,7 @@ Public Class level3
 
     Private Sub CustomInitialize()
 
-        level1 = tool.loadScene("Content\\levels\\levelthree.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\levelthree.scnx", ContentManagerName)
         ' currentship must be 1 or 11. Any other value leaves Character unset, and every frame of
         ' CustomActivity reads Character.
         If globalVariables.currentship = 1 Then
@@ -2408,7 +2408,7 @@ Public Class level3
                 ' the later unlock.
                 globalVariables.level = 4
             End If
-            FlatRedBall.SpriteManager.RemoveScene(level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
@@ -2496,7 +2496,7 @@ Public Class level3
             levelfail.Play()
             cash = cash + (score / 2)
 
-            FlatRedBall.SpriteManager.RemoveScene(level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)

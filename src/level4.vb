@@ -327,7 +327,7 @@ Public Class level4
 
     Dim reloadcounter As Double
 
-    Dim level1 As FlatRedBall.Scene
+    Dim levelScene As FlatRedBall.Scene
     Dim tool As New tools
 
     Dim scoretext As FlatRedBall.Graphics.Text
@@ -547,7 +547,7 @@ Public Class level4
     ''' </summary>
     Private Sub CustomInitialize()
 
-        level1 = tool.loadScene("Content\\levels\\levelfour.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\levelfour.scnx", ContentManagerName)
 
         ' Character is set only for currentship 1 or 11, and the other of those two ship sprites
         ' becomes extraship. CustomActivity reads Character every frame.
@@ -4106,7 +4106,7 @@ Public Class level4
 
             End If
 
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
 
@@ -4254,7 +4254,7 @@ Public Class level4
             ' Losing still pays half the score as cash but leaves level unchanged.
             cash = cash + (score / 2)
 
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
 

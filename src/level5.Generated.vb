@@ -171,7 +171,7 @@ Partial Public Class level5
     Private enemydmg As Double
     Private playerhitcounter As Double
     Private reloadcounter As Double
-    Private level1 As FlatRedBall.Scene
+    Private levelScene As FlatRedBall.Scene
     ''' <summary>
     ''' Each level5 instance gets its own tools helper, created with the field before
     ''' CustomInitialize runs.

@@ -19,9 +19,9 @@ Partial Public Class level5
     ''' </summary>
     Private Sub CustomInitialize()
 
-        ' level1 is the scene handle that both end-of-level branches pass to
+        ' levelScene is the scene handle that both end-of-level branches pass to
         ' SpriteManager.RemoveScene.
-        level1 = tool.loadScene("Content\\levels\\levelfive.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\levelfive.scnx", ContentManagerName)
 
 
         ' Only ship values 1 and 11 are handled, so globalVariables.currentship must be one of
@@ -2260,7 +2260,7 @@ Partial Public Class level5
 
             ' Everything this level added is taken out of the managers before the switch to
             ' gameResults.
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
 
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
@@ -2346,7 +2346,7 @@ Partial Public Class level5
         If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
             TextManager.RemoveText(multiplierX)

@@ -277,7 +277,7 @@ Dim enemy4hitcounter As Double
 Dim enemydmg As Double
 Dim playerhitcounter As Double
 Dim reloadcounter As Double
-Dim level1 As FlatRedBall.Scene
+Dim levelScene As FlatRedBall.Scene
 Dim tool As New tools
 Dim scoretext As FlatRedBall.Graphics.Text
 Dim scoretext1 As FlatRedBall.Graphics.Text
@@ -326,7 +326,7 @@ Dim ssSpeed as Integer = 2
     ''' values. Every field CustomActivity reads is assigned here.
     ''' </summary>
     Private Sub CustomInitialize()
-        level1 = tool.loadScene("Content\\levels\\levelsix.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\levelsix.scnx", ContentManagerName)
         ' Only currentship 1 or 11 assigns Character and extraship. CustomActivity reads Character
         ' every frame, so it needs one of these two values.
         If globalVariables.currentship = 1 Then
@@ -2363,7 +2363,7 @@ Dim ssSpeed as Integer = 2
                 globalVariables.level = 7
             End If
             ' The scene, texts and sprites are removed before MoveToScreen.
-            FlatRedBall.SpriteManager.RemoveScene(level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
             FlatRedBall.Graphics.TextManager.RemoveText(multiplierX)
@@ -2438,7 +2438,7 @@ Dim ssSpeed as Integer = 2
         If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
-            FlatRedBall.SpriteManager.RemoveScene(level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(levelScene, True)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
             FlatRedBall.Graphics.TextManager.RemoveText(multiplierX)

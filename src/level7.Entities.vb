@@ -211,7 +211,7 @@ Partial Public Class level7
     Private enemydmg As Double
     Private playerhitcounter As Double
     Private reloadcounter As Double
-    Private level1 As FlatRedBall.Scene
+    Private levelScene As FlatRedBall.Scene
 
     Private tool As tools = New tools
     Private scoretext, scoretext1, multipliertext As FlatRedBall.Graphics.Text

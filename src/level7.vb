@@ -107,7 +107,7 @@ Partial Public Class level7
     End Function
 
     Private Sub CustomInitialize()
-        Me.level1 = tool.loadScene("Content\\levels\\levelseven.scnx", ContentManagerName)
+        Me.levelScene = tool.loadScene("Content\\levels\\levelseven.scnx", ContentManagerName)
 
 
         ' globalVariables.currentship must be 1 or 11. Every later use of Character depends on one
@@ -2173,7 +2173,7 @@ Partial Public Class level7
             globalVariables.cash += globalVariables.score / 2
             If globalVariables.level <= 7 Then globalVariables.level = 8
             ' The scene is removed first, then each text and sprite, and MoveToScreen comes last.
-            FlatRedBall.SpriteManager.RemoveScene(Me.level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(Me.levelScene, True)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
             FlatRedBall.Graphics.TextManager.RemoveText(multiplierX)
@@ -2250,7 +2250,7 @@ Partial Public Class level7
         If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash += globalVariables.score / 2
-            FlatRedBall.SpriteManager.RemoveScene(Me.level1, True)
+            FlatRedBall.SpriteManager.RemoveScene(Me.levelScene, True)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
             FlatRedBall.Graphics.TextManager.RemoveText(multiplierX)

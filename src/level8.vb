@@ -178,7 +178,7 @@ Public Class level8
     Dim playerhitcounter As Double
     Dim reloadcounter As Double
 
-    Dim level1 As FlatRedBall.Scene
+    Dim levelScene As FlatRedBall.Scene
 
 
     Dim scoretext As FlatRedBall.Graphics.Text
@@ -350,7 +350,7 @@ Public Class level8
 
         'loading scene
 
-        level1 = tool.loadScene("Content\\levels\\leveleight.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\leveleight.scnx", ContentManagerName)
 
         'loading sprites
         If globalVariables.currentship = 1 Then
@@ -3075,7 +3075,7 @@ Public Class level8
             End If
             ' The scene and the sprites and texts listed here are removed by hand before changing
             ' screens. The losing exit below removes the same list, so keep the two lists in step.
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
             TextManager.RemoveText(multiplierX)
@@ -3155,7 +3155,7 @@ Public Class level8
             ' Losing still pays out half the score but leaves the level unchanged.
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
-            SpriteManager.RemoveScene(level1, True)
+            SpriteManager.RemoveScene(levelScene, True)
             TextManager.RemoveText(scoretext)
             TextManager.RemoveText(scoretext1)
             TextManager.RemoveText(multiplierX)

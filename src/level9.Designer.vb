@@ -146,7 +146,7 @@ Partial Public Class level9
 
     Private Sub CustomInitialize()
         'load level from file
-        level1 = tool.loadScene("Content\\levels\\levelnine.scnx", ContentManagerName)
+        levelScene = tool.loadScene("Content\\levels\\levelnine.scnx", ContentManagerName)
         'load items from file
 
 
@@ -2553,7 +2553,7 @@ Partial Public Class level9
             If globalVariables.level <= 9 Then
                 globalVariables.level = 10
             End If
-            SpriteManager.RemoveScene(level1, true)
+            SpriteManager.RemoveScene(levelScene, true)
 
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)
@@ -2633,7 +2633,7 @@ Partial Public Class level9
         If health <= 0 And Not IsActivityFinished Then
             levelfail.Play()
             globalVariables.cash = globalVariables.cash + (globalVariables.score / 2)
-            SpriteManager.RemoveScene(level1, true)
+            SpriteManager.RemoveScene(levelScene, true)
 
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext)
             FlatRedBall.Graphics.TextManager.RemoveText(scoretext1)

@@ -218,7 +218,7 @@ Partial Public Class level9
 	Dim reloadcounter as Double
 	
 	'-- Objects ------
-	Dim level1 as Scene
+	Dim levelScene as Scene
 
 	'-- Classes -----
 	Dim tool As tools = New tools

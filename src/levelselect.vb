@@ -23,7 +23,7 @@ Public Class levelselect
 
     Dim tool As New tools
 
-    Private c As FlatRedBall.Scene
+    Private levelselectScene As FlatRedBall.Scene
     
     Private leveloneicon As FlatRedBall.Sprite
     Private leveltwoicon As FlatRedBall.Sprite
@@ -227,7 +227,7 @@ Public Class levelselect
 
         ' CustomInitialize runs from AddToManagers, which is also called when the screen
         ' restarts after a pause, so this loading repeats on each such call.
-        Me.c = tool.loadScene("Content\\levels\\levelselect.scnx", Me.ContentManagerName)
+        Me.levelselectScene = tool.loadScene("Content\\levels\\levelselect.scnx", Me.ContentManagerName)
 
 
         Me.leveloneicon = tool.loadSprite("Level1icon1")
@@ -383,7 +383,7 @@ Public Class levelselect
         ' teardown list is repeated in all eleven branches, so a sprite added to this screen
         ' must be added to each list.
         if Me.bullet.CollideAgainst(Me.leveloneicon) And globalVariables.level >= 1
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -405,7 +405,7 @@ Public Class levelselect
         End If
 
         if Me.bullet.CollideAgainst(Me.leveltwoicon) And globalVariables.level >= 2
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -426,7 +426,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.levelthreeicon) And globalVariables.level >= 3
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -447,7 +447,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.levelfouricon) And globalVariables.level >= 4
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -468,7 +468,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.levelfiveicon) And globalVariables.level >= 5
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -489,7 +489,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.levelsixicon) And globalVariables.level >= 6
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -510,7 +510,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.levelsevenicon) And globalVariables.level >= 7
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -531,7 +531,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.leveleighticon) And globalVariables.level >= 8
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -552,7 +552,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.levelnineicon) And globalVariables.level >= 9
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -573,7 +573,7 @@ Public Class levelselect
 
         End If
         if Me.bullet.CollideAgainst(Me.leveltenicon) And globalVariables.level >= 10
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
@@ -595,7 +595,7 @@ Public Class levelselect
         End If
         ' The customization icon has no level requirement.
         if Me.bullet.CollideAgainst(Me.customization)
-            SpriteManager.RemoveScene(c, true)
+            SpriteManager.RemoveScene(levelselectScene, true)
             SpriteManager.RemoveSprite(Me.leveloneicon)
             SpriteManager.RemoveSprite(Me.leveltwoicon)
             SpriteManager.RemoveSprite(Me.levelthreeicon)
