@@ -108,11 +108,11 @@ Public Class level1
     ''' </summary>
     Private misslecheck As Boolean
     ''' <summary>
-    ''' True while missile 1 still needs a target, and cleared once one is chosen. targetlocked1
+    ''' True while missile 1 still needs a target, and cleared once one is chosen. seekingtarget2
     ''' does the same for missile 2.
     ''' </summary>
-    Private targetlocked As Boolean
-    Private targetlocked1 As Boolean
+    Private seekingtarget1 As Boolean
+    Private seekingtarget2 As Boolean
     Private misslecountcheck1 As Boolean
     Private misslecountcheck2 As Boolean
     Private enemyhit1 As Boolean
@@ -1051,43 +1051,43 @@ Public Class level1
                 missle1.XAcceleration = -20
                 missle2.XAcceleration = -20
                 misslecheck = True
-                targetlocked = True
-                targetlocked1 = True
+                seekingtarget1 = True
+                seekingtarget2 = True
 
             End If
 
             ' Each missile locks once per launch onto the enemy whose distance from it is strictly
             ' greater than the other two, and only if that enemy's X is below 4. A tie, or an
             ' enemy at X 4 or more, leaves the lock open. The test then repeats on later frames
-            ' until targetlocked is cleared.
-            If distance11 > distance12 And distance11 > distance13 And enemy1.X < 4 And misslecheck = True And targetlocked = True Then
+            ' until seekingtarget1 is cleared.
+            If distance11 > distance12 And distance11 > distance13 And enemy1.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 1
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance12 > distance11 And distance12 > distance13 And enemy2.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance12 > distance11 And distance12 > distance13 And enemy2.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 2
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance13 > distance11 And distance13 > distance12 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance13 > distance11 And distance13 > distance12 And enemy3.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 3
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance21 > distance22 And distance21 > distance23 And enemy1.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance21 > distance22 And distance21 > distance23 And enemy1.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 1
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance22 > distance21 And distance22 > distance23 And enemy2.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance22 > distance21 And distance22 > distance23 And enemy2.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 2
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance23 > distance21 And distance23 > distance22 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And enemy3.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 3
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
             ' If both missiles chose the same enemy, missile 1 takes the next index. Target 3

@@ -145,8 +145,8 @@ Public Class level10
     Dim collisionenemy4 As Boolean
     Dim collisionenemy5 As Boolean
     Dim misslecheck As Boolean
-    Dim targetlocked As Boolean
-    Dim targetlocked1 As Boolean
+    Dim seekingtarget1 As Boolean
+    Dim seekingtarget2 As Boolean
     Dim target1 As Integer
     Dim target2 As Integer
     Dim misslecountcheck1 As Boolean
@@ -1042,56 +1042,56 @@ Private Sub CustomInitialize()
                 missle2.XAcceleration = -20
 
                 misslecheck = True 'checks to see if missle has been fired so that the other missles wont home in on the same target
-                targetlocked = True
-                targetlocked1 = True
+                seekingtarget1 = True
+                seekingtarget2 = True
 
             End If
             ' A missile takes the enemy whose distance is strictly greater than all four others,
             ' that is, the farthest one, and only if that enemy is left of X 4. On a tie, or if
-            ' the farthest enemy is at X 4 or beyond, nothing is chosen. targetlocked then stays
+            ' the farthest enemy is at X 4 or beyond, nothing is chosen. seekingtarget1 then stays
             ' True and the test repeats next frame. misslecheck must also be True. Only a launch
             ' sets it, and any missile hit or exit clears it, which also ends the other missile's
             ' search.
-            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And distance11 > distance15 And enemy1.X < 4 And misslecheck = True And targetlocked = True Then 'sets target for missle 1
+            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And distance11 > distance15 And enemy1.X < 4 And misslecheck = True And seekingtarget1 = True Then 'sets target for missle 1
                 target1 = 1
-                targetlocked = False
+                seekingtarget1 = False
             End If
-            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And distance12 > distance15 And enemy2.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And distance12 > distance15 And enemy2.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 2
-                targetlocked = False
+                seekingtarget1 = False
             End If
-            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And distance13 > distance15 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And distance13 > distance15 And enemy3.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 3
-                targetlocked = False
+                seekingtarget1 = False
             End If
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And distance14 > distance15 And enemy4.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And distance14 > distance15 And enemy4.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 4
-                targetlocked = False
+                seekingtarget1 = False
             End If
-            If distance15 > distance11 And distance15 > distance12 And distance15 > distance13 And distance15 > distance14 And enemy5.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance15 > distance11 And distance15 > distance12 And distance15 > distance13 And distance15 > distance14 And enemy5.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 5
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And distance21 > distance25 And enemy1.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And distance21 > distance25 And enemy1.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 1
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And distance22 > distance25 And enemy2.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And distance22 > distance25 And enemy2.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 2
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And distance23 > distance25 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And distance23 > distance25 And enemy3.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 3
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And distance24 > distance25 And enemy4.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And distance24 > distance25 And enemy4.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 4
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance25 > distance21 And distance25 > distance22 And distance25 > distance23 And distance25 > distance24 And enemy5.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance25 > distance21 And distance25 > distance22 And distance25 > distance23 And distance25 > distance24 And enemy5.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 5
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
             ' When both missiles pick the same enemy, missile 1 moves to the next number. Both are

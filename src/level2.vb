@@ -120,8 +120,8 @@ Public Class level2
     Private Collisionenemy3 As Boolean
 
     Private misslecheck As Boolean
-    Private targetlocked As Boolean
-    Private targetlocked1 As Boolean
+    Private seekingtarget1 As Boolean
+    Private seekingtarget2 As Boolean
 
     Private misslecountcheck1 As Boolean
     Private misslecountcheck2 As Boolean
@@ -1117,37 +1117,37 @@ Public Class level2
                 missle1.XAcceleration = -20
                 missle2.XAcceleration = -20
                 misslecheck = True
-                targetlocked = True
-                targetlocked1 = True
+                seekingtarget1 = True
+                seekingtarget2 = True
             End If
 
             ' Each test takes the enemy whose distance to missile1 is strictly greater than both
             ' others, and only once that enemy has moved left of X 4. When distances are equal no
             ' test passes and the lock stays open, so the choice is tried again on later frames.
-            If distance11 > distance12 And distance11 > distance13 And enemy1.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance11 > distance12 And distance11 > distance13 And enemy1.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 1
-                targetlocked = False
+                seekingtarget1 = False
             End If
-            If distance12 > distance11 And distance12 > distance13 And enemy2.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance12 > distance11 And distance12 > distance13 And enemy2.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 2
-                targetlocked = False
+                seekingtarget1 = False
             End If
-            If distance13 > distance11 And distance13 > distance12 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance13 > distance11 And distance13 > distance12 And enemy3.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 3
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance21 > distance22 And distance21 > distance23 And enemy1.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance21 > distance22 And distance21 > distance23 And enemy1.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 1
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance22 > distance21 And distance22 > distance23 And enemy2.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance22 > distance21 And distance22 > distance23 And enemy2.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 2
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance23 > distance21 And distance23 > distance22 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And enemy3.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 3
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
             ' When both missiles chose the same enemy, missile1 moves to the next number: 1

@@ -213,9 +213,9 @@ Public Class level4
 
     Dim misslecheck As Boolean
 
-    Dim targetlocked As Boolean
+    Dim seekingtarget1 As Boolean
 
-    Dim targetlocked1 As Boolean
+    Dim seekingtarget2 As Boolean
 
     Dim misslecountcheck1 As Boolean
 
@@ -1590,59 +1590,59 @@ Public Class level4
 
                 misslecheck = True
 
-                targetlocked = True
+                seekingtarget1 = True
 
-                targetlocked1 = True
+                seekingtarget2 = True
 
             End If
 
             ' Locks missile1 on the enemy whose distance is strictly larger than all three others,
             ' and only if that enemy is left of X = 4. Ties lock nothing. While the test fails,
-            ' targetlocked stays True and the test repeats each frame.
-            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And enemy1.X < 4 And misslecheck = True And targetlocked = True Then
+            ' seekingtarget1 stays True and the test repeats each frame.
+            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And enemy1.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 1
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
 
-            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And enemy2.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And enemy2.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 2
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And enemy3.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 3
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
 
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 4
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            ' Same rule for missile2, using targetlocked1. The two missiles pick independently,
+            ' Same rule for missile2, using seekingtarget2. The two missiles pick independently,
             ' and a clash is settled just below.
-            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And enemy1.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And enemy1.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 1
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
 
-            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And enemy2.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And enemy2.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 2
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 3
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
 
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 4
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
             ' Equal targets, including both still 0, move target1 up by one. A clash on 4 gives 5,

@@ -114,8 +114,8 @@ Partial Public Class level5
     Private Collisionenemy3 As Boolean
     Private collisionenemy4 As Boolean
     Private misslecheck As Boolean
-    Private targetlocked As Boolean
-    Private targetlocked1 As Boolean
+    Private seekingtarget1 As Boolean
+    Private seekingtarget2 As Boolean
     Private misslecountcheck1 As Boolean
     Private misslecountcheck2 As Boolean
     Private enemyhit1 As Boolean

@@ -765,54 +765,54 @@ Partial Public Class level5
                 ' up leftward.
                 missle1.XAcceleration = -20
                 missle2.XAcceleration = -20
-                ' targetlocked and targetlocked1 are one-shot flags. The first selection test that
+                ' seekingtarget1 and seekingtarget2 are one-shot flags. The first selection test that
                 ' passes for each missile sets its target and clears its flag, so the target holds
                 ' until the next launch.
                 misslecheck = True
-                targetlocked = True
-                targetlocked1 = True
+                seekingtarget1 = True
+                seekingtarget2 = True
 
             End If
 
             ' Only an enemy whose X is below 4 can be picked. The comparisons are strict, so on a
             ' tie no test passes and the flag stays set for the next frame.
-            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And enemy1.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And enemy1.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 1
-                targetlocked = False
+                seekingtarget1 = False
 
             End If
-            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And enemy2.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And enemy2.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 2
-                targetlocked = False
+                seekingtarget1 = False
 
             End If
-            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And enemy3.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 3
-                targetlocked = False
+                seekingtarget1 = False
 
             End If
 
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 4
-                targetlocked = False
+                seekingtarget1 = False
 
             End If
 
-            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And enemy1.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And enemy1.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 1
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And enemy2.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And enemy2.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 2
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 3
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 4
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
             ' Two missiles may not share a target, so missle1 moves on to the next number. If both

@@ -217,11 +217,11 @@ Dim misslecheck As Boolean
 ''' <summary>
 ''' TRUE while missile 1 still needs a target; set to FALSE once one is chosen.
 ''' </summary>
-Dim targetlocked As Boolean
+Dim seekingtarget1 As Boolean
 ''' <summary>
-''' Same as targetlocked, for missile 2.
+''' Same as seekingtarget1, for missile 2.
 ''' </summary>
-Dim targetlocked1 As Boolean
+Dim seekingtarget2 As Boolean
 Dim misslecountcheck1 As Boolean
 Dim misslecountcheck2 As Boolean
 Dim enemyhit1 As Boolean
@@ -956,47 +956,47 @@ Dim ssSpeed as Integer = 2
                 missle1.XAcceleration = -20
                 missle2.XAcceleration = -20
                 misslecheck = TRUE
-                targetlocked = TRUE
-                targetlocked1 = TRUE
+                seekingtarget1 = TRUE
+                seekingtarget2 = TRUE
             End If
 
 
             ' A missile takes a target only when one distance is strictly greater than the other
             ' three and that enemy is left of X 4. On a tie, or with no enemy that qualifies, it
-            ' stays unassigned and tries again next frame. Clearing targetlocked makes the choice
+            ' stays unassigned and tries again next frame. Clearing seekingtarget1 makes the choice
             ' once per launch and blocks the later checks in the same frame.
-            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And enemy1.X < 4 And misslecheck = TRUE And targetlocked = TRUE Then
+            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And enemy1.X < 4 And misslecheck = TRUE And seekingtarget1 = TRUE Then
                 target1 = 1
-                targetlocked = FALSE
+                seekingtarget1 = FALSE
             End If
-            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And enemy2.X < 4 And misslecheck = TRUE And targetlocked = TRUE Then
+            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And enemy2.X < 4 And misslecheck = TRUE And seekingtarget1 = TRUE Then
                 target1 = 2
-                targetlocked = FALSE
+                seekingtarget1 = FALSE
             End If
-            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And enemy3.X < 4 And misslecheck = TRUE And targetlocked = TRUE Then
+            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And enemy3.X < 4 And misslecheck = TRUE And seekingtarget1 = TRUE Then
                 target1 = 3
-                targetlocked = FALSE
+                seekingtarget1 = FALSE
             End If
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = TRUE And targetlocked = TRUE Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And enemy4.X < 4 And misslecheck = TRUE And seekingtarget1 = TRUE Then
                 target1 = 4
-                targetlocked = FALSE
+                seekingtarget1 = FALSE
             End If
 
-            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And enemy1.X < 4 And misslecheck = TRUE And targetlocked1 = TRUE Then
+            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And enemy1.X < 4 And misslecheck = TRUE And seekingtarget2 = TRUE Then
                 target2 = 1
-                targetlocked1 = FALSE
+                seekingtarget2 = FALSE
             End If
-            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And enemy2.X < 4 And misslecheck = TRUE And targetlocked1 = TRUE Then
+            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And enemy2.X < 4 And misslecheck = TRUE And seekingtarget2 = TRUE Then
                 target2 = 2
-                targetlocked1 = FALSE
+                seekingtarget2 = FALSE
             End If
-            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = TRUE And targetlocked1 = TRUE Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And enemy3.X < 4 And misslecheck = TRUE And seekingtarget2 = TRUE Then
                 target2 = 3
-                targetlocked1 = FALSE
+                seekingtarget2 = FALSE
             End If
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = TRUE And targetlocked1 = TRUE Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And enemy4.X < 4 And misslecheck = TRUE And seekingtarget2 = TRUE Then
                 target2 = 4
-                targetlocked1 = FALSE
+                seekingtarget2 = FALSE
             End If
 
             ' Shifting target1 keeps the two missiles off the same enemy. If both chose enemy 4,

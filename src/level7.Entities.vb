@@ -133,8 +133,8 @@ Partial Public Class level7
     ''' <summary>
     ''' True while the missile still has to choose a target after a launch.
     ''' </summary>
-    Private targetlocked As Boolean
-    Private targetlocked1 As Boolean
+    Private seekingtarget1 As Boolean
+    Private seekingtarget2 As Boolean
     Private misslecountcheck1 As Boolean
     Private misslecountcheck2 As Boolean
     Private enemyhit1 As Boolean

@@ -668,62 +668,62 @@ Partial Public Class level7
                 missle1.XAcceleration = -20
                 missle2.XAcceleration = -20
                 misslecheck = True
-                targetlocked = True
-                targetlocked1 = True
+                seekingtarget1 = True
+                seekingtarget2 = True
             End If
 
             ' After a launch each missile picks a target once. It takes the enemy whose distance
             ' is strictly larger than the other four, and only while that enemy is left of X 4.
-            ' Clearing targetlocked keeps the choice until the next launch. If no line matches,
+            ' Clearing seekingtarget1 keeps the choice until the next launch. If no line matches,
             ' the search repeats on the next frame and the previous target number stays.
-            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And distance11 > distance15 And enemy1.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance11 > distance12 And distance11 > distance13 And distance11 > distance14 And distance11 > distance15 And enemy1.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 1
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And distance12 > distance15 And enemy2.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance12 > distance11 And distance12 > distance13 And distance12 > distance14 And distance12 > distance15 And enemy2.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 2
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And distance13 > distance15 And enemy3.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance13 > distance11 And distance13 > distance12 And distance13 > distance14 And distance13 > distance15 And enemy3.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 3
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And distance14 > distance15 And enemy4.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance14 > distance11 And distance14 > distance12 And distance14 > distance13 And distance14 > distance15 And enemy4.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 4
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance15 > distance11 And distance15 > distance12 And distance15 > distance13 And distance15 > distance14 And enemy5.X < 4 And misslecheck = True And targetlocked = True Then
+            If distance15 > distance11 And distance15 > distance12 And distance15 > distance13 And distance15 > distance14 And enemy5.X < 4 And misslecheck = True And seekingtarget1 = True Then
                 target1 = 5
-                targetlocked = False
+                seekingtarget1 = False
             End If
 
-            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And distance21 > distance25 And enemy1.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance21 > distance22 And distance21 > distance23 And distance21 > distance24 And distance21 > distance25 And enemy1.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 1
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And distance22 > distance25 And enemy2.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance22 > distance21 And distance22 > distance23 And distance22 > distance24 And distance22 > distance25 And enemy2.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 2
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And distance23 > distance25 And enemy3.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance23 > distance21 And distance23 > distance22 And distance23 > distance24 And distance23 > distance25 And enemy3.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 3
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And distance24 > distance25 And enemy4.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance24 > distance21 And distance24 > distance22 And distance24 > distance23 And distance24 > distance25 And enemy4.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 4
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
 
-            If distance25 > distance21 And distance25 > distance22 And distance25 > distance23 And distance25 > distance24 And enemy5.X < 4 And misslecheck = True And targetlocked1 = True Then
+            If distance25 > distance21 And distance25 > distance22 And distance25 > distance23 And distance25 > distance24 And enemy5.X < 4 And misslecheck = True And seekingtarget2 = True Then
                 target2 = 5
-                targetlocked1 = False
+                seekingtarget2 = False
             End If
             ' The two missiles are kept on different numbers by moving missle1 to the next one.
             ' Equal 5s turn target1 into 6, which none of the steering lines handle. Two 0s turn

@@ -132,8 +132,8 @@ Partial Public Class level9
 	Dim collisionenemy4 As Boolean
 	Dim collisionenemy5 As Boolean
 	Dim misslecheck As Boolean
-	Dim targetlocked as Boolean
-	Dim targetlocked1 as Boolean
+	Dim seekingtarget1 as Boolean
+	Dim seekingtarget2 as Boolean
 	Dim misslecountcheck1 as Boolean
 	Dim misslecountcheck2 as Boolean
 	Dim enemyhit1 as Boolean
