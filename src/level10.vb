@@ -2800,7 +2800,7 @@ Private Sub CustomInitialize()
         '~~~~~~~~~~~Level clear~~~~~~~~~~~
         If globalVariables.score >= 1500 Then
 
-            globalVariables.cash = CInt(globalVariables.cash + globalVariables.score / 2) 'when leve complete player gets money equal to half of the score
+            globalVariables.cash = globalVariables.cash + globalVariables.score / 2 'when leve complete player gets money equal to half of the score
             ' This only raises the unlock; a stored level above 7 is left as it is.
             If globalVariables.level <= 7 Then
                 globalVariables.level = 8 'unlocks next level and vars
@@ -2882,7 +2882,7 @@ Private Sub CustomInitialize()
 
 
             levelfail.Play()
-            globalVariables.cash = CInt(globalVariables.cash + globalVariables.score / 2) 'player gets money equal to half of the score
+            globalVariables.cash = globalVariables.cash + globalVariables.score / 2 'player gets money equal to half of the score
 
 
             'removes the level's scene, text and sprites

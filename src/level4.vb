@@ -4246,9 +4246,8 @@ Public Class level4
         End If
 
 
-        ' Nothing converts to 0 for a Double, so this is the same test as health <= 0. It is the
-        ' losing end of the level.
-        If health <= Nothing And Not IsActivityFinished Then
+        ' It is the losing end of the level.
+        If health <= 0 And Not IsActivityFinished Then
 
             levelfail.Play()
             ' Losing still pays half the score as cash but leaves level unchanged.

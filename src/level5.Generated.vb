@@ -13,7 +13,7 @@ Imports FlatRedBall.Screens
 Partial Public Class level5
     Inherits FlatRedBall.Screens.Screen
 
-#Region "Standard Fields (Do not add recompile to be done here - use Custom Fields instead)"
+#Region "Fields"
     ''' <summary>
     ''' These fields are shared by both halves of this partial class. CustomInitialize sets them and
     ''' CustomActivity reads them every frame.
