@@ -68,9 +68,9 @@ Public Class level1
     Private uibg As FlatRedBall.Sprite
     Private rocketlauncher As FlatRedBall.Sprite
 
-    Private num1 As Integer
-    Private num2 As Integer
-    Private num3 As Integer
+    Private firethreshold1 As Integer
+    Private firethreshold2 As Integer
+    Private firethreshold3 As Integer
     Private addedscore As Integer
     Private songchoice As Integer
 
@@ -2274,28 +2274,28 @@ Public Class level1
         ' Thresholds are redrawn every frame from 5 to 9, since the upper bound is exclusive. The
         ' timer sprite moves right at 5 units per second and wraps past 10, a cycle of about 2
         ' seconds. Once it passes 9, every draw allows a shot.
-        num1 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num2 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num3 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
 
         ' An enemy fires only while its X is between -20 and 0 and its shot is ready (X above 20).
         ' The shot starts at enemy.X + 2, at most 2, and moves right at 20 units per second. It is
         ' not ready again until it crosses X 20 or is parked.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
             enemylazer.Play()
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
             bullet7.XVelocity = 20
         End If
 
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
             bullet8.XVelocity = 20
         End If
 
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y

@@ -117,11 +117,11 @@ Public Class level10
     Dim ofstarsandmadness As Microsoft.Xna.Framework.Media.Song
 
     'Variables
-    Dim num1 As Integer
-    Dim num2 As Integer
-    Dim num3 As Integer
-    Dim num4 As Integer
-    Dim num5 As Integer
+    Dim firethreshold1 As Integer
+    Dim firethreshold2 As Integer
+    Dim firethreshold3 As Integer
+    Dim firethreshold4 As Integer
+    Dim firethreshold5 As Integer
     Dim addedscore As Integer
 
     Dim enemy1health As Integer
@@ -2724,11 +2724,11 @@ Private Sub CustomInitialize()
         End If
 
         ' Random.Next excludes the upper bound, so each roll is 5 to 9.
-        num1 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
-        num2 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
-        num3 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
-        num4 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
-        num5 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
+        firethreshold1 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
+        firethreshold2 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
+        firethreshold3 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
+        firethreshold4 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
+        firethreshold5 = FlatRedBallServices.Random.Next(5, 10) 'creates random number
 
         ' The timer sprite's X works as the enemies' firing clock. It moves right at 5 units per
         ' second and is reset to 0 past 10, so one cycle takes about 2 seconds. Each enemy fires
@@ -2736,32 +2736,32 @@ Private Sub CustomInitialize()
         ' timer.X is past 9 every enemy with a free shot passes. A shot counts as free while its X
         ' is above 20. That covers both parking spots (30 and 50) and a shot that flew off past
         ' the right edge. The enemy must also be between X -20 and 0.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then 'if variable timer gets to random number and bullet is off screen and enemy is on screen fire bullet
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then 'if variable timer gets to random number and bullet is off screen and enemy is on screen fire bullet
             enemylazer.Play()
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
             bullet7.XVelocity = 20
         End If
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then 'bullets sped up
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then 'bullets sped up
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
             bullet8.XVelocity = 20
         End If
 
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then 'bullets sped up
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then 'bullets sped up
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y
             bullet9.XVelocity = 20
         End If
-        If timer.X > num4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then 'bullets sped up
+        If timer.X > firethreshold4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then 'bullets sped up
             enemylazer.Play()
             bullet10.X = enemy4.X + 2
             bullet10.Y = enemy4.Y
             bullet10.XVelocity = 20
         End If
-        If timer.X > num5 And bullet11.X > 20 And enemy5.X > -20 And enemy5.X < 0 Then 'bullets sped up
+        If timer.X > firethreshold5 And bullet11.X > 20 And enemy5.X > -20 And enemy5.X < 0 Then 'bullets sped up
 
             enemylazer.Play()
             bullet11.X = enemy5.X + 2

@@ -84,9 +84,9 @@ Public Class level2
     Private level2bg As Sprite
 
 
-    Private num1 As Integer
-    Private num2 As Integer
-    Private num3 As Integer
+    Private firethreshold1 As Integer
+    Private firethreshold2 As Integer
+    Private firethreshold3 As Integer
     Private addedscore As Integer
     Private songchoice As Integer
 
@@ -2334,17 +2334,17 @@ Public Class level2
 
         'enemy bullets
 
-        num1 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBallServices.Random.Next(5, 10)
         ' New firing thresholds from 5 to 9 are drawn every frame. The timer sprite moves right at
         ' 5 and goes back to 0 past X 10, so it works as a repeating clock. An enemy fires once
         ' the clock passes its threshold.
-        num2 = FlatRedBallServices.Random.Next(5, 10)
-        num3 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBallServices.Random.Next(5, 10)
 
         ' An enemy fires only when its shot is parked, meaning right of X 20, and the enemy is on
         ' screen between X -20 and 0. The shot starts 2 units to its right and flies right at 20
         ' toward the ship.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
             enemylazer.Play()
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
@@ -2352,7 +2352,7 @@ Public Class level2
 
         End If
 
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
@@ -2360,7 +2360,7 @@ Public Class level2
 
         End If
 
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y

@@ -151,13 +151,13 @@ Public Class level4
     ''' <summary>
     ''' Per-frame fire thresholds for enemies 1 to 4, redrawn from 5 to 9.
     ''' </summary>
-    Dim num1 As Integer
+    Dim firethreshold1 As Integer
 
-    Dim num2 As Integer
+    Dim firethreshold2 As Integer
 
-    Dim num3 As Integer
+    Dim firethreshold3 As Integer
 
-    Dim num4 As Integer
+    Dim firethreshold4 As Integer
 
     Dim addedscore As Integer
 
@@ -3995,18 +3995,18 @@ Public Class level4
         End If
 
         ' Redrawn every frame. Next(5, 10) never returns 10, so the range is 5 to 9.
-        num1 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBallServices.Random.Next(5, 10)
 
-        num2 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBallServices.Random.Next(5, 10)
 
-        num3 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBallServices.Random.Next(5, 10)
 
-        num4 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold4 = FlatRedBallServices.Random.Next(5, 10)
 
         ' An enemy fires when three things hold. The timer sprite has passed that enemy's
         ' threshold, drawn each frame from 5 to 9. Its own shot is free, with X above 20. It is in
         ' view between X -20 and 0. Shots travel at 20 toward positive X, where the player is.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
 
             enemylazer.Play()
 
@@ -4018,7 +4018,7 @@ Public Class level4
 
         End If
 
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
 
             enemylazer.Play()
 
@@ -4030,7 +4030,7 @@ Public Class level4
 
         End If
 
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
 
             enemylazer.Play()
 
@@ -4042,7 +4042,7 @@ Public Class level4
 
         End If
 
-        If timer.X > num4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
+        If timer.X > firethreshold4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
 
             enemylazer.Play()
 

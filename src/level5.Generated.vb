@@ -80,10 +80,10 @@ Partial Public Class level5
     Private ammobar As FlatRedBall.Sprite
     Private uibg As FlatRedBall.Sprite
     Private rocketlauncher As FlatRedBall.Sprite
-    Private num1 As Integer
-    Private num2 As Integer
-    Private num3 As Integer
-    Private num4 As Integer
+    Private firethreshold1 As Integer
+    Private firethreshold2 As Integer
+    Private firethreshold3 As Integer
+    Private firethreshold4 As Integer
     ''' <summary>
     ''' addedscore is an Integer, so each kill's score is rounded when stored.
     ''' </summary>

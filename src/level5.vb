@@ -2186,36 +2186,36 @@ Partial Public Class level5
 
         ' New thresholds from 5 to 9 are drawn every frame, one per enemy, so firing times vary
         ' within each timer cycle.
-        num1 = FlatRedBallServices.Random.Next(5, 10)
-        num2 = FlatRedBallServices.Random.Next(5, 10)
-        num3 = FlatRedBallServices.Random.Next(5, 10)
-        num4 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold4 = FlatRedBallServices.Random.Next(5, 10)
 
         ' An enemy fires only when its shot is free (X above 20), it sits between X -20 and 0, and
         ' the timer has passed its threshold. A shot that flies past the ship becomes free again
         ' once it is beyond X 20.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
             enemylazer.Play()
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
             bullet7.XVelocity = 20
         End If
 
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
             bullet8.XVelocity = 20
         End If
 
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y
             bullet9.XVelocity = 20
         End If
 
-        If timer.X > num4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
+        If timer.X > firethreshold4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
             enemylazer.Play()
             bullet10.X = enemy4.X + 2
             bullet10.Y = enemy4.Y

@@ -168,10 +168,10 @@ Dim rocketlauncher As FlatRedBall.Sprite
 ''' <summary>
 ''' Enemy fire thresholds, drawn again every frame.
 ''' </summary>
-Dim num1 As Integer
-Dim num2 As Integer
-Dim num3 As Integer
-Dim num4 As Integer
+Dim firethreshold1 As Integer
+Dim firethreshold2 As Integer
+Dim firethreshold3 As Integer
+Dim firethreshold4 As Integer
 Dim addedscore As Integer
 Dim songchoice As Integer
 ''' <summary>
@@ -2292,35 +2292,35 @@ Dim ssSpeed as Integer = 2
 
 
         'enemy gun conrol
-        num1 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num2 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num3 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num4 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold4 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
 
 
         ' An enemy fires only while it is on the left side (X between -20 and 0) and its own shot
-        ' is free. num1 to num4 are drawn again every frame from 5 to 9, because the upper bound
+        ' is free. firethreshold1 to firethreshold4 are drawn again every frame from 5 to 9, because the upper bound
         ' of Random.Next is excluded, so fire starts at a random point in each timer cycle.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
             enemylazer.Play()
             ' The shot starts 2 units right of the enemy and moves at 20 toward the player's side.
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
             bullet7.XVelocity = 20
         End If
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
             bullet8.XVelocity = 20
         End If
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y
             bullet9.XVelocity = 20
         End If
-        If timer.X > num4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
+        If timer.X > firethreshold4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
             enemylazer.Play()
             bullet10.X = enemy4.X + 2
             bullet10.Y = enemy4.Y

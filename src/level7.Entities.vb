@@ -87,11 +87,11 @@ Partial Public Class level7
     ''' <summary>
     ''' Per-frame random fire thresholds from 5 to 9, compared against timer.X.
     ''' </summary>
-    Private num1 As Integer
-    Private num2 As Integer
-    Private num3 As Integer
-    Private num4 As Integer
-    Private num5 As Integer
+    Private firethreshold1 As Integer
+    Private firethreshold2 As Integer
+    Private firethreshold3 As Integer
+    Private firethreshold4 As Integer
+    Private firethreshold5 As Integer
     ''' <summary>
     ''' An Integer, so the fractional score of a kill is rounded when stored.
     ''' </summary>

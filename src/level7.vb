@@ -2106,40 +2106,40 @@ Partial Public Class level7
         If star15.X > 22 Then star15.X = FlatRedBall.FlatRedBallServices.Random.Next(-35, -25)
 
 
-        num1 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num2 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num3 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num4 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
-        num5 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold4 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
+        firethreshold5 = FlatRedBall.FlatRedBallServices.Random.Next(5, 10)
         ' timer moves at 5 units per second and is set back to 0 past X 10, so its X repeats every
         ' 2 seconds. The thresholds above are redrawn from 5 to 9 every frame. An enemy shoots
         ' when timer.X is above its threshold, its bullet is parked (X > 20), and it is between X
         ' -20 and 0. The shot moves at +20 toward the ship at X 8.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
             enemylazer.Play()
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
             bullet7.XVelocity = 20
         End If
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
             bullet8.XVelocity = 20
         End If
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y
             bullet9.XVelocity = 20
         End If
-        If timer.X > num4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
+        If timer.X > firethreshold4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
             enemylazer.Play()
             bullet10.X = enemy4.X + 2
             bullet10.Y = enemy4.Y
             bullet10.XVelocity = 20
         End If
-        If timer.X > num5 And bullet11.X > 20 And enemy5.X > -20 And enemy5.X < 0 Then
+        If timer.X > firethreshold5 And bullet11.X > 20 And enemy5.X > -20 And enemy5.X < 0 Then
             enemylazer.Play()
             bullet11.X = enemy5.X + 2
             bullet11.Y = enemy5.Y

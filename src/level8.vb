@@ -80,11 +80,11 @@ Public Class level8
     Dim uibg As Sprite
     Dim rocketlauncher As Sprite
 
-    Dim num1 As Integer
-    Dim num2 As Integer
-    Dim num3 As Integer
-    Dim num4 As Integer
-    Dim num5 As Integer
+    Dim firethreshold1 As Integer
+    Dim firethreshold2 As Integer
+    Dim firethreshold3 As Integer
+    Dim firethreshold4 As Integer
+    Dim firethreshold5 As Integer
     Dim addedscore As Integer
     Dim songchoice As Integer
     Dim target1 As Integer
@@ -2974,19 +2974,19 @@ Public Class level8
 
         'enemy shooting code  experiminting with frequency of bullets
 
-        num1 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold1 = FlatRedBallServices.Random.Next(5, 10)
         ' Thresholds are redrawn every frame, from 5 to 9 (upper bound excluded).
-        num2 = FlatRedBallServices.Random.Next(5, 10)
-        num3 = FlatRedBallServices.Random.Next(5, 10)
-        num4 = FlatRedBallServices.Random.Next(5, 10)
-        num5 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold2 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold3 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold4 = FlatRedBallServices.Random.Next(5, 10)
+        firethreshold5 = FlatRedBallServices.Random.Next(5, 10)
 
         ' The timer sprite is used as a clock. It moves right at 5 and is reset above 10, so it
         ' sweeps 0 to 10 every 2 seconds. An enemy fires only when the clock passes its threshold,
         ' its own shot is parked (X > 20; shots park at 30 or 50), and it is on screen between X
         ' -20 and 0. Past 5 (1 s into a sweep) a shot becomes possible; past 9 (1.8 s) every
         ' threshold is passed.
-        If timer.X > num1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
+        If timer.X > firethreshold1 And bullet7.X > 20 And enemy1.X > -20 And enemy1.X < 0 Then
             enemylazer.Play()
             bullet7.X = enemy1.X + 2
             bullet7.Y = enemy1.Y
@@ -2994,7 +2994,7 @@ Public Class level8
 
         End If
 
-        If timer.X > num2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
+        If timer.X > firethreshold2 And bullet8.X > 20 And enemy2.X > -20 And enemy2.X < 0 Then
             enemylazer.Play()
             bullet8.X = enemy2.X + 2
             bullet8.Y = enemy2.Y
@@ -3003,7 +3003,7 @@ Public Class level8
 
         End If
 
-        If timer.X > num3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
+        If timer.X > firethreshold3 And bullet9.X > 20 And enemy3.X > -20 And enemy3.X < 0 Then
             enemylazer.Play()
             bullet9.X = enemy3.X + 2
             bullet9.Y = enemy3.Y
@@ -3011,7 +3011,7 @@ Public Class level8
 
         End If
 
-        If timer.X > num4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
+        If timer.X > firethreshold4 And bullet10.X > 20 And enemy4.X > -20 And enemy4.X < 0 Then
             enemylazer.Play()
             bullet10.X = enemy4.X + 2
             bullet10.Y = enemy4.Y
@@ -3020,7 +3020,7 @@ Public Class level8
 
         End If
 
-        If timer.X > num5 And bullet11.X > 20 And enemy5.X > -20 And enemy5.X < 0 Then
+        If timer.X > firethreshold5 And bullet11.X > 20 And enemy5.X > -20 And enemy5.X < 0 Then
             enemylazer.Play()
             bullet11.X = enemy5.X + 2
             bullet11.Y = enemy5.Y

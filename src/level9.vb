@@ -89,11 +89,11 @@ Partial Public Class level9
 
 	'-- Variables ------
 	
-	Dim num1 as Integer
-	Dim num2 as Integer
-	Dim num3 as Integer
-	Dim num4 as Integer
-	Dim num5 as Integer
+	Dim firethreshold1 as Integer
+	Dim firethreshold2 as Integer
+	Dim firethreshold3 as Integer
+	Dim firethreshold4 as Integer
+	Dim firethreshold5 as Integer
 	''' <summary>
 	''' Kill score is 1 + multiplier * 0.1, rounded when stored as an Integer: multiplier 4 gives
 	''' 1.4 → 1, and multiplier 5 gives 1.5 → 2.
